@@ -1,0 +1,7 @@
+namespace FMLAXCLib
+{
+    using System.Runtime.InteropServices;
+    
+    [ComVisible(false)]
+    public delegate void _DFmlaxcEvents_OnEnterEventHandler();
+}
