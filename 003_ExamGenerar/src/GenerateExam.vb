@@ -10,7 +10,7 @@ Imports Xceed.FileSystem
 ''' Builds one exam file from the database and packs it with its media into a ZIP. All state is
 ''' module-level, including file number 1, so calls to ExamGenerar must not overlap.
 ''' </summary>
-Module GenerateExam
+Public Module GenerateExam
     Private cnn As OleDbConnection = Nothing
     Private QryInstructions As String = "Select * FROM tblGeneralParameters"
     ''' <summary>

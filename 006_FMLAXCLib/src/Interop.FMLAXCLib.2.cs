@@ -5,7 +5,7 @@ namespace FMLAXCLib
     [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | global::System.Runtime.InteropServices.TypeLibTypeFlags.FControl)]
     [global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
     [global::System.Runtime.InteropServices.ComSourceInterfacesAttribute("FMLAXCLib._DFmlaxcEvents\0\0")]
-    public class FmlaxcClass : _DFmlaxc, Fmlaxc, _DFmlaxcEvents_Event
+    public partial class FmlaxcClass : _DFmlaxc, Fmlaxc, _DFmlaxcEvents_Event
     {
         [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [global::System.Runtime.InteropServices.DispIdAttribute(44)]
