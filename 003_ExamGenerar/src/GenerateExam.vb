@@ -119,8 +119,7 @@ Public Module GenerateExam
             '5.- Creates the oleDB reader to process the record set
             dr = cmd.ExecuteReader
 
-            ' If the query returns no rows, this blank question is still added to the collection
-            ' after the loop.
+            ' If the query returns no rows, the exam is not generated.
             wpclsQuestionGenerate = New clsQuestionGenerate
             wpclsAnswersGenerate = New clsAnswersGenerate
             wpCollectAnswersGenerate = New CollectAnswersGenerate
@@ -222,19 +221,21 @@ Public Module GenerateExam
                                     wpclsQuestionGenerate.QuestionNameMedia = IIf(IsDBNull(.Item("Media")) = True, " ", .Item("Media"))
                                 End If
                                 ' The first row of each question also carries its first answer.
-                                ' The type-specific answer fields are set here as well, and the
-                                ' answer columns are read without DBNull checks, so each question
-                                ' needs at least one answer row.
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                If wpclsAnswersGenerate.Correct Then
-                                    ' True/False answers get fixed text chosen by CorrectAnswer.
-                                    ' The writer sends only this first answer for type 1.
-                                    wpclsAnswersGenerate.AnswerText = "Verdadero"
-                                Else
-                                    wpclsAnswersGenerate.AnswerText = "Falso"
+                                ' The type-specific answer fields are set here as well. A question
+                                ' without answers comes through the LEFT JOIN with a DBNull
+                                ' idAnswer and gets no answer.
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    If wpclsAnswersGenerate.Correct Then
+                                        ' True/False answers get fixed text chosen by CorrectAnswer.
+                                        ' The writer sends only this first answer for type 1.
+                                        wpclsAnswersGenerate.AnswerText = "Verdadero"
+                                    Else
+                                        wpclsAnswersGenerate.AnswerText = "Falso"
+                                    End If
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                                 End If
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                             Case 2
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -248,14 +249,16 @@ Public Module GenerateExam
                                 End If
                                 ' Yes/No works like True/False. The text comes from CorrectAnswer
                                 ' and only the first answer is written.
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                If wpclsAnswersGenerate.Correct Then
-                                    wpclsAnswersGenerate.AnswerText = "Yes"
-                                Else
-                                    wpclsAnswersGenerate.AnswerText = "No"
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    If wpclsAnswersGenerate.Correct Then
+                                        wpclsAnswersGenerate.AnswerText = "Yes"
+                                    Else
+                                        wpclsAnswersGenerate.AnswerText = "No"
+                                    End If
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                                 End If
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                             Case 3
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -267,22 +270,24 @@ Public Module GenerateExam
                                     wpclsQuestionGenerate.IncludesMedia = True
                                     wpclsQuestionGenerate.QuestionNameMedia = IIf(IsDBNull(.Item("Media")) = True, " ", .Item("Media"))
                                 End If
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
-                                ' Only one media name is kept per answer, in this priority: video,
-                                ' then audio, then image.
-                                If .Item("AIncludesVideo") Or .Item("AIncludesAudio") Or .Item("AIncludesImage") Then
-                                    wpclsAnswersGenerate.IncludesMedia = True
-                                    If .Item("AIncludesVideo") Then
-                                        wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerVideo")
-                                    ElseIf .Item("AIncludesAudio") Then
-                                        wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerAudio")
-                                    ElseIf .Item("AIncludesImage") Then
-                                        wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerImage")
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                    ' Only one media name is kept per answer, in this priority: video,
+                                    ' then audio, then image.
+                                    If .Item("AIncludesVideo") Or .Item("AIncludesAudio") Or .Item("AIncludesImage") Then
+                                        wpclsAnswersGenerate.IncludesMedia = True
+                                        If .Item("AIncludesVideo") Then
+                                            wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerVideo")
+                                        ElseIf .Item("AIncludesAudio") Then
+                                            wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerAudio")
+                                        ElseIf .Item("AIncludesImage") Then
+                                            wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerImage")
+                                        End If
                                     End If
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                                 End If
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                             Case 4
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -294,20 +299,22 @@ Public Module GenerateExam
                                     wpclsQuestionGenerate.IncludesMedia = True
                                     wpclsQuestionGenerate.QuestionNameMedia = IIf(IsDBNull(.Item("Media")) = True, " ", .Item("Media"))
                                 End If
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
-                                If .Item("AIncludesVideo") Or .Item("AIncludesAudio") Or .Item("AIncludesImage") Then
-                                    wpclsAnswersGenerate.IncludesMedia = True
-                                    If .Item("AIncludesVideo") Then
-                                        wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerVideo")
-                                    ElseIf .Item("AIncludesAudio") Then
-                                        wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerAudio")
-                                    ElseIf .Item("AIncludesImage") Then
-                                        wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerImage")
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                    If .Item("AIncludesVideo") Or .Item("AIncludesAudio") Or .Item("AIncludesImage") Then
+                                        wpclsAnswersGenerate.IncludesMedia = True
+                                        If .Item("AIncludesVideo") Then
+                                            wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerVideo")
+                                        ElseIf .Item("AIncludesAudio") Then
+                                            wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerAudio")
+                                        ElseIf .Item("AIncludesImage") Then
+                                            wpclsAnswersGenerate.AnswerNameMedia = .Item("AnswerImage")
+                                        End If
                                     End If
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                                 End If
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                             Case 7
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -319,10 +326,12 @@ Public Module GenerateExam
                                     wpclsQuestionGenerate.IncludesMedia = True
                                     wpclsQuestionGenerate.QuestionNameMedia = IIf(IsDBNull(.Item("Media")) = True, " ", .Item("Media"))
                                 End If
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                End If
                             Case 8
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -334,14 +343,16 @@ Public Module GenerateExam
                                     wpclsQuestionGenerate.IncludesMedia = True
                                     wpclsQuestionGenerate.QuestionNameMedia = IIf(IsDBNull(.Item("Media")) = True, " ", .Item("Media"))
                                 End If
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
-                                ' Order and PairUnion are written together into the matching
-                                ' answer line. Both must be set for every answer of type 8.
-                                wpclsAnswersGenerate.Order = .Item("Sequence")
-                                wpclsAnswersGenerate.PairUnion = .Item("PairUnion")
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                    ' Order and PairUnion are written together into the matching
+                                    ' answer line. Both must be set for every answer of type 8.
+                                    wpclsAnswersGenerate.Order = .Item("Sequence")
+                                    wpclsAnswersGenerate.PairUnion = .Item("PairUnion")
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                End If
                             Case 9
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -353,11 +364,13 @@ Public Module GenerateExam
                                     wpclsQuestionGenerate.IncludesMedia = True
                                     wpclsQuestionGenerate.QuestionNameMedia = IIf(IsDBNull(.Item("Media")) = True, " ", .Item("Media"))
                                 End If
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
-                                wpclsAnswersGenerate.Order = .Item("Sequence")
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                    wpclsAnswersGenerate.Order = .Item("Sequence")
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                End If
                             Case 12
                                 wpclsQuestionGenerate.Question = IIf(IsDBNull(.Item("QuestionText")) = True, " ", .Item("QuestionText"))
                                 wpclsQuestionGenerate.QExplanation = IIf(IsDBNull(.Item("QuestionExplanation")) = True, " ", .Item("QuestionExplanation"))
@@ -370,10 +383,12 @@ Public Module GenerateExam
                                 ' a file.
                                 wpclsQuestionGenerate.IncludesMedia = True
                                 wpclsQuestionGenerate.QuestionNameMedia = .Item("QuestionDetailText")
-                                wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
-                                wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
-                                wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
-                                wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                If Not IsDBNull(.Item("idAnswer")) Then
+                                    wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
+                                    wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                    wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
+                                    wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
+                                End If
                         End Select
                     Else
                         ' Each extra row becomes a new answer object added to the current
@@ -460,7 +475,7 @@ Public Module GenerateExam
                                         wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                                 End Select
                             ' Incorrect answers share one path for every type. Order and PairUnion
-                            ' are not read here.
+                            ' are read for matching and sequence answers, and default to 0.
                             Case CStr(False)
                                 ' Media flags default to False on DBNull, so an answer with no
                                 ' media columns adds no media name.
@@ -481,6 +496,8 @@ Public Module GenerateExam
                                 End If
                                 wpclsAnswersGenerate.Correct = .Item("CorrectAnswer")
                                 wpclsAnswersGenerate.AnswerText = .Item("AnswerText")
+                                wpclsAnswersGenerate.Order = IIf(IsDBNull(.Item("Sequence")) = True, 0, .Item("Sequence"))
+                                wpclsAnswersGenerate.PairUnion = IIf(IsDBNull(.Item("PairUnion")) = True, 0, .Item("PairUnion"))
                                 wpclsAnswersGenerate.IdAnswer = .Item("idAnswer")
                                 wpCollectAnswersGenerate.Add(wpclsAnswersGenerate)
                         End Select
@@ -490,6 +507,7 @@ Public Module GenerateExam
                     ' whether its question changed.
                     QQuestion1Id = QQuestionId
                 End While
+                If counter = 0 Then Throw New System.Exception("el examen " & prmidExamen.ToString & " no existe o no tiene preguntas")
                 ' The last question is never closed inside the loop, so it is stored here.
                 wpclsQuestionGenerate.Answers = wpCollectAnswersGenerate
                 wpCollectQuestionsGenerate.Add(wpclsQuestionGenerate)
@@ -569,8 +587,10 @@ Public Module GenerateExam
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
                         ' Only the first answer is written for True/False. Its text carries the
-                        ' result, so no ° mark is used.
-                        PrintLine(1, CMSL.EncryptString("A¬" & instance.Answers.Item(0).AnswerText & "¬" & CStr(instance.Answers.Item(0).IdAnswer) & "¬"))
+                        ' result, so no ° mark is used. A question without answers has no A line.
+                        If instance.Answers.Count > 0 Then
+                            PrintLine(1, CMSL.EncryptString("A¬" & instance.Answers.Item(0).AnswerText & "¬" & CStr(instance.Answers.Item(0).IdAnswer) & "¬"))
+                        End If
                     Case 2
                         '******** Yes/No question
                         PrintLine(1, CMSL.EncryptString(CStr(instance.TypeQ) & "¬" & CStr(instance.IdQ) & "¬" & instance.Question))
@@ -585,7 +605,9 @@ Public Module GenerateExam
                         Else
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
-                        PrintLine(1, CMSL.EncryptString("A¬" & instance.Answers.Item(0).AnswerText & "¬" & CStr(instance.Answers.Item(0).IdAnswer) & "¬"))
+                        If instance.Answers.Count > 0 Then
+                            PrintLine(1, CMSL.EncryptString("A¬" & instance.Answers.Item(0).AnswerText & "¬" & CStr(instance.Answers.Item(0).IdAnswer) & "¬"))
+                        End If
                     Case 3
                         '******** Multiple Choice Question (one Answers right)
                         PrintLine(1, CMSL.EncryptString(CStr(instance.TypeQ) & "¬" & CStr(instance.IdQ) & "¬" & instance.Question))

@@ -56,9 +56,13 @@ Public Class GenerateExamTests
              If(audio Is Nothing, 0, 1), If(image Is Nothing, 0, 1), If(audio, CObj(DBNull.Value)), If(image, CObj(DBNull.Value)))
     End Sub
 
-    Private Sub CreateExam()
+    Private Sub CreateParameters()
         CreateSchema()
         Exec("INSERT INTO tblGeneralParameters VALUES ('ITF', 'IYN', 'IM1', 'IMN', 'ICO', 'IMA', 'ISE', 'IMF')")
+    End Sub
+
+    Private Sub CreateExam()
+        CreateParameters()
         Exec("INSERT INTO tblSchool VALUES (1, 'Escuela Uno')")
         Exec("INSERT INTO tblInstructor VALUES (1, 'Ana', 'Lopez', 'Diaz', 'Dra.')")
         Exec("INSERT INTO tblClass VALUES (1, 1, 1)")
@@ -106,11 +110,8 @@ Public Class GenerateExamTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ExamFileHoldsTheEncodedLinesAndItsSize()
-        CreateExam()
-        Generate()
-        Dim bytes() As Byte
+    ' Decodes the exam file inside the ZIP, trailer included.
+    Private Function ExamLines(ByRef bytes() As Byte) As List(Of String)
         Using archive As ZipArchive = ZipFile.OpenRead(Path.Combine(ExamPath, "examen7.zip")), content As New MemoryStream()
             archive.GetEntry("examen7.txt").Open().CopyTo(content)
             bytes = content.ToArray()
@@ -119,6 +120,15 @@ Public Class GenerateExamTests
         Dim lines As New List(Of String)(text.Split(New String() {vbCrLf}, StringSplitOptions.None))
         Assert.Equal("", lines.Last())
         lines.RemoveAt(lines.Count - 1)
+        Return lines
+    End Function
+
+    <Fact>
+    Public Sub ExamFileHoldsTheEncodedLinesAndItsSize()
+        CreateExam()
+        Generate()
+        Dim bytes() As Byte = Nothing
+        Dim lines As List(Of String) = ExamLines(bytes)
         Dim decoded = lines.Select(Function(l) CMSL.EncryptString(l)).ToList()
 
         Dim expected As String() = {
@@ -136,11 +146,27 @@ Public Class GenerateExamTests
         Assert.Equal("F¬" & sizeBeforeTrailer, decoded.Last())
     End Sub
 
+    <Fact>
+    Public Sub QuestionsWithoutAnswersAndNotCorrectOrderedAnswersAreWritten()
+        CreateExam()
+        Exec("DELETE FROM tblAnswer WHERE idQuestion IN (1, 3)")
+        Exec("UPDATE tblAnswer SET CorrectAnswer = 0 WHERE idAnswer IN (82, 92)")
+        Generate()
+        Dim decoded = ExamLines(Nothing).Select(Function(l) CMSL.EncryptString(l)).ToList()
+
+        Assert.Equal(New String() {"1¬1¬Q1", "IITF", "EE1", "T30¬q1.png", "2¬2¬Q2"}, decoded.Skip(1).Take(5))
+        Assert.Equal(New String() {"3¬3¬Q3", "IIM1", "EE3", "T20", "4¬4¬Q4"}, decoded.Skip(10).Take(5))
+        Assert.Contains("A21Dos¬82¬", decoded)
+        Assert.Contains("A2Segundo¬92¬", decoded)
+    End Sub
+
     <Theory>
-    <InlineData(True)>
-    <InlineData(False)>
-    Public Sub MissingParametersOrTablesRaiseTheLoadError(ByVal withSchema As Boolean)
-        If withSchema Then CreateSchema()
+    <InlineData(0)>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub MissingTablesParametersOrExamRaiseTheLoadError(ByVal filled As Integer)
+        If filled = 1 Then CreateSchema()
+        If filled = 2 Then CreateParameters()
         Dim ex = Assert.Throws(Of Exception)(Function() Generate())
         Assert.StartsWith("Error: Error al cargar la información para generar el examen: ", ex.Message)
         Assert.False(File.Exists(Path.Combine(ExamPath, "examen7.zip")))
