@@ -27,10 +27,10 @@ Public Module GenerateExam
     Private wpclsAnswersGenerate As clsAnswersGenerate
     Private wpCollectAnswersGenerate As CollectAnswersGenerate
     ''' <summary>
-    ''' QQuestion1Id holds the question id of the previous row. A change between it and QQuestionId
-    ''' starts a new question.
+    ''' QPreviousQuestionId holds the question id of the previous row. A change between it and
+    ''' QQuestionId starts a new question.
     ''' </summary>
-    Private QQuestion1Id, QQuestionId As Integer
+    Private QPreviousQuestionId, QQuestionId As Integer
     Private QType As Integer
     Private wpDate As DateTime
     Private HQuizTemplate As String
@@ -126,7 +126,7 @@ Public Module GenerateExam
             counter = 0
             ' Zero stands for "no previous question", so the first row always starts a new
             ' question. This assumes no question has id 0.
-            QQuestion1Id = 0
+            QPreviousQuestionId = 0
             '6.- Fills the record set
             With dr
                 While .Read()
@@ -189,7 +189,7 @@ Public Module GenerateExam
                     ' idQuestion comes through INNER JOINs, so it is read without a DBNull check.
                     QQuestionId = .Item("idQuestion")
                     counter = counter + 1
-                    If QQuestionId <> QQuestion1Id Then
+                    If QQuestionId <> QPreviousQuestionId Then
                         ' On the first row there is no finished question to store yet. After that,
                         ' the question just completed gets its answers and is added.
                         If counter > 1 Then
@@ -505,7 +505,7 @@ Public Module GenerateExam
 
                     ' This must run on every row, including the first, so the next row can tell
                     ' whether its question changed.
-                    QQuestion1Id = QQuestionId
+                    QPreviousQuestionId = QQuestionId
                 End While
                 If counter = 0 Then Throw New System.Exception("el examen " & prmidExamen.ToString & " no existe o no tiene preguntas")
                 ' The last question is never closed inside the loop, so it is stored here.
@@ -547,10 +547,10 @@ Public Module GenerateExam
         Dim path As String
         Dim SizeNew As Long
         Dim instance As clsQuestionGenerate
-        Dim TrueFalseAnswer As clsAnswersGenerate
-        Dim YesNoAnswer As clsAnswersGenerate
-        Dim MSHAnswer As clsAnswersGenerate
-        Dim CompleChAnswer As clsAnswersGenerate
+        Dim MCh1Answer As clsAnswersGenerate
+        Dim MChNAnswer As clsAnswersGenerate
+        Dim SequenceAnswer As clsAnswersGenerate
+        Dim MChFormulaAnswer As clsAnswersGenerate
         Dim MatchingAnswer As clsAnswersGenerate
         Try
             ' ExamPath must not end with a separator, because one is added here.
@@ -622,28 +622,28 @@ Public Module GenerateExam
                         Else
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
-                        For Each TrueFalseAnswer In instance.Answers
+                        For Each MCh1Answer In instance.Answers
                             ' A° marks a correct answer and a plain A marks an incorrect one. The
                             ' media name goes in the third field only when the file exists.
-                            If TrueFalseAnswer.Correct Then
-                                If TrueFalseAnswer.IncludesMedia Then
-                                    If File.Exists(MediaPath & TrueFalseAnswer.AnswerNameMedia) Then
-                                        PrintLine(1, CMSL.EncryptString("A°" & TrueFalseAnswer.AnswerText & "¬" & CStr(TrueFalseAnswer.IdAnswer) & "¬" & TrueFalseAnswer.AnswerNameMedia))
+                            If MCh1Answer.Correct Then
+                                If MCh1Answer.IncludesMedia Then
+                                    If File.Exists(MediaPath & MCh1Answer.AnswerNameMedia) Then
+                                        PrintLine(1, CMSL.EncryptString("A°" & MCh1Answer.AnswerText & "¬" & CStr(MCh1Answer.IdAnswer) & "¬" & MCh1Answer.AnswerNameMedia))
                                     Else
-                                        PrintLine(1, CMSL.EncryptString("A°" & TrueFalseAnswer.AnswerText & "¬" & CStr(TrueFalseAnswer.IdAnswer) & "¬"))
+                                        PrintLine(1, CMSL.EncryptString("A°" & MCh1Answer.AnswerText & "¬" & CStr(MCh1Answer.IdAnswer) & "¬"))
                                     End If
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A°" & TrueFalseAnswer.AnswerText & "¬" & CStr(TrueFalseAnswer.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A°" & MCh1Answer.AnswerText & "¬" & CStr(MCh1Answer.IdAnswer) & "¬"))
                                 End If
                             Else
-                                If TrueFalseAnswer.IncludesMedia Then
-                                    If File.Exists(MediaPath & TrueFalseAnswer.AnswerNameMedia) Then
-                                        PrintLine(1, CMSL.EncryptString("A" & TrueFalseAnswer.AnswerText & "¬" & CStr(TrueFalseAnswer.IdAnswer) & "¬" & TrueFalseAnswer.AnswerNameMedia))
+                                If MCh1Answer.IncludesMedia Then
+                                    If File.Exists(MediaPath & MCh1Answer.AnswerNameMedia) Then
+                                        PrintLine(1, CMSL.EncryptString("A" & MCh1Answer.AnswerText & "¬" & CStr(MCh1Answer.IdAnswer) & "¬" & MCh1Answer.AnswerNameMedia))
                                     Else
-                                        PrintLine(1, CMSL.EncryptString("A" & TrueFalseAnswer.AnswerText & "¬" & CStr(TrueFalseAnswer.IdAnswer) & "¬"))
+                                        PrintLine(1, CMSL.EncryptString("A" & MCh1Answer.AnswerText & "¬" & CStr(MCh1Answer.IdAnswer) & "¬"))
                                     End If
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A" & TrueFalseAnswer.AnswerText & "¬" & CStr(TrueFalseAnswer.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A" & MCh1Answer.AnswerText & "¬" & CStr(MCh1Answer.IdAnswer) & "¬"))
                                 End If
                             End If
                         Next
@@ -661,26 +661,26 @@ Public Module GenerateExam
                         Else
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
-                        For Each YesNoAnswer In instance.Answers
-                            If YesNoAnswer.Correct Then
-                                If YesNoAnswer.IncludesMedia Then
-                                    If File.Exists(MediaPath & YesNoAnswer.AnswerNameMedia) Then
-                                        PrintLine(1, CMSL.EncryptString("A°" & YesNoAnswer.AnswerText & "¬" & CStr(YesNoAnswer.IdAnswer) & "¬" & YesNoAnswer.AnswerNameMedia))
+                        For Each MChNAnswer In instance.Answers
+                            If MChNAnswer.Correct Then
+                                If MChNAnswer.IncludesMedia Then
+                                    If File.Exists(MediaPath & MChNAnswer.AnswerNameMedia) Then
+                                        PrintLine(1, CMSL.EncryptString("A°" & MChNAnswer.AnswerText & "¬" & CStr(MChNAnswer.IdAnswer) & "¬" & MChNAnswer.AnswerNameMedia))
                                     Else
-                                        PrintLine(1, CMSL.EncryptString("A°" & YesNoAnswer.AnswerText & "¬" & CStr(YesNoAnswer.IdAnswer) & "¬"))
+                                        PrintLine(1, CMSL.EncryptString("A°" & MChNAnswer.AnswerText & "¬" & CStr(MChNAnswer.IdAnswer) & "¬"))
                                     End If
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A°" & YesNoAnswer.AnswerText & "¬" & CStr(YesNoAnswer.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A°" & MChNAnswer.AnswerText & "¬" & CStr(MChNAnswer.IdAnswer) & "¬"))
                                 End If
                             Else
-                                If YesNoAnswer.IncludesMedia Then
-                                    If File.Exists(MediaPath & YesNoAnswer.AnswerNameMedia) Then
-                                        PrintLine(1, CMSL.EncryptString("A" & YesNoAnswer.AnswerText & "¬" & CStr(YesNoAnswer.IdAnswer) & "¬" & YesNoAnswer.AnswerNameMedia))
+                                If MChNAnswer.IncludesMedia Then
+                                    If File.Exists(MediaPath & MChNAnswer.AnswerNameMedia) Then
+                                        PrintLine(1, CMSL.EncryptString("A" & MChNAnswer.AnswerText & "¬" & CStr(MChNAnswer.IdAnswer) & "¬" & MChNAnswer.AnswerNameMedia))
                                     Else
-                                        PrintLine(1, CMSL.EncryptString("A" & YesNoAnswer.AnswerText & "¬" & CStr(YesNoAnswer.IdAnswer) & "¬"))
+                                        PrintLine(1, CMSL.EncryptString("A" & MChNAnswer.AnswerText & "¬" & CStr(MChNAnswer.IdAnswer) & "¬"))
                                     End If
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A" & YesNoAnswer.AnswerText & "¬" & CStr(YesNoAnswer.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A" & MChNAnswer.AnswerText & "¬" & CStr(MChNAnswer.IdAnswer) & "¬"))
                                 End If
                             End If
                         Next
@@ -698,18 +698,18 @@ Public Module GenerateExam
                         Else
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
-                        Dim CompleChAnswers As clsAnswersGenerate
-                        For Each CompleChAnswers In instance.Answers
-                            If CompleChAnswers.Correct Then
+                        Dim CompleteAnswer As clsAnswersGenerate
+                        For Each CompleteAnswer In instance.Answers
+                            If CompleteAnswer.Correct Then
                                 ' Both branches write the same line, so fill-in answers never
                                 ' carry a media name.
-                                If File.Exists(MediaPath & CompleChAnswers.AnswerNameMedia) Then
-                                    PrintLine(1, CMSL.EncryptString("A°" & CompleChAnswers.AnswerText & "¬" & CStr(CompleChAnswers.IdAnswer) & "¬"))
+                                If File.Exists(MediaPath & CompleteAnswer.AnswerNameMedia) Then
+                                    PrintLine(1, CMSL.EncryptString("A°" & CompleteAnswer.AnswerText & "¬" & CStr(CompleteAnswer.IdAnswer) & "¬"))
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A°" & CompleChAnswers.AnswerText & "¬" & CStr(CompleChAnswers.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A°" & CompleteAnswer.AnswerText & "¬" & CStr(CompleteAnswer.IdAnswer) & "¬"))
                                 End If
                             Else
-                                PrintLine(1, CMSL.EncryptString("A" & CompleChAnswers.AnswerText & "¬" & CStr(CompleChAnswers.IdAnswer) & "¬"))
+                                PrintLine(1, CMSL.EncryptString("A" & CompleteAnswer.AnswerText & "¬" & CStr(CompleteAnswer.IdAnswer) & "¬"))
                             End If
                         Next
                     Case 8
@@ -745,10 +745,10 @@ Public Module GenerateExam
                         Else
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
-                        For Each MSHAnswer In instance.Answers
+                        For Each SequenceAnswer In instance.Answers
                             ' Sequence answers put Order right after A. With Order 3 and text
                             ' Paris, the line is A3Paris¬id¬.
-                            PrintLine(1, CMSL.EncryptString("A" & CStr(MSHAnswer.Order) & MSHAnswer.AnswerText & "¬" & CStr(MSHAnswer.IdAnswer) & "¬"))
+                            PrintLine(1, CMSL.EncryptString("A" & CStr(SequenceAnswer.Order) & SequenceAnswer.AnswerText & "¬" & CStr(SequenceAnswer.IdAnswer) & "¬"))
                         Next
                     Case 12
                         '******** Multiple Choice Fomula question (more than one Answers right)
@@ -763,20 +763,20 @@ Public Module GenerateExam
                             PrintLine(1, CMSL.EncryptString("T" & CStr(instance.QuestionTime)))
                         End If
 
-                        For Each CompleChAnswer In instance.Answers
-                            If CompleChAnswer.Correct Then
-                                If CompleChAnswer.IncludesMedia Then
+                        For Each MChFormulaAnswer In instance.Answers
+                            If MChFormulaAnswer.Correct Then
+                                If MChFormulaAnswer.IncludesMedia Then
                                     ' Type 12 answers write their media name without checking
                                     ' whether the file exists.
-                                    PrintLine(1, CMSL.EncryptString("A°" & CompleChAnswer.AnswerText & "¬" & CStr(CompleChAnswer.IdAnswer) & "¬" & CompleChAnswer.AnswerNameMedia))
+                                    PrintLine(1, CMSL.EncryptString("A°" & MChFormulaAnswer.AnswerText & "¬" & CStr(MChFormulaAnswer.IdAnswer) & "¬" & MChFormulaAnswer.AnswerNameMedia))
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A°" & CompleChAnswer.AnswerText & "¬" & CStr(CompleChAnswer.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A°" & MChFormulaAnswer.AnswerText & "¬" & CStr(MChFormulaAnswer.IdAnswer) & "¬"))
                                 End If
                             Else
-                                If CompleChAnswer.IncludesMedia Then
-                                    PrintLine(1, CMSL.EncryptString("A" & CompleChAnswer.AnswerText & "¬" & CStr(CompleChAnswer.IdAnswer) & "¬" & CompleChAnswer.AnswerNameMedia))
+                                If MChFormulaAnswer.IncludesMedia Then
+                                    PrintLine(1, CMSL.EncryptString("A" & MChFormulaAnswer.AnswerText & "¬" & CStr(MChFormulaAnswer.IdAnswer) & "¬" & MChFormulaAnswer.AnswerNameMedia))
                                 Else
-                                    PrintLine(1, CMSL.EncryptString("A" & CompleChAnswer.AnswerText & "¬" & CStr(CompleChAnswer.IdAnswer) & "¬"))
+                                    PrintLine(1, CMSL.EncryptString("A" & MChFormulaAnswer.AnswerText & "¬" & CStr(MChFormulaAnswer.IdAnswer) & "¬"))
                                 End If
                             End If
                         Next
@@ -803,18 +803,18 @@ Public Module GenerateExam
     ''' </summary>
     Private Sub CreaArchivoZIP(ByRef prmExamPath As String, ByRef prmfileName As String, ByRef prmPath As String, ByRef prmMediaPath As String)
         Dim MyZipFile As ZipArchive
-        Dim FileIntoZIPFile, FilePicture As AbstractFile
+        Dim FileIntoZIPFile, ZIPDiskFile As AbstractFile
         Dim instance As clsQuestionGenerate
         Try
             ' The license key must be set before any Xceed object is created.
             Licenser.LicenseKey = "<XCEED-ZIP-LICENSE-KEY>"
-            FilePicture = New DiskFolder(prmExamPath).GetFile(prmfileName & ".zip")
+            ZIPDiskFile = New DiskFolder(prmExamPath).GetFile(prmfileName & ".zip")
             ' An earlier ZIP with the same name is deleted, so the archive holds only this run's
             ' files.
-            If FilePicture.Exists Then
-                FilePicture.Delete()
+            If ZIPDiskFile.Exists Then
+                ZIPDiskFile.Delete()
             End If
-            MyZipFile = New ZipArchive(FilePicture)
+            MyZipFile = New ZipArchive(ZIPDiskFile)
             FileIntoZIPFile = New DiskFile(prmPath)
             ' Passing True to CopyTo replaces an entry that already has the same name. A media
             ' file shared by several questions is therefore stored once.
@@ -849,11 +849,11 @@ Public Module GenerateExam
                                 End If
                                 ' Multiple-choice answers can have their own media. Those files
                                 ' are packed alongside the question's media.
-                                Dim TrueFalseAnswer As clsAnswersGenerate
-                                For Each TrueFalseAnswer In instance.Answers
-                                    If TrueFalseAnswer.IncludesMedia Then
-                                        If File.Exists(prmMediaPath & TrueFalseAnswer.AnswerNameMedia) Then
-                                            FileIntoZIPFile = New DiskFile(prmMediaPath & TrueFalseAnswer.AnswerNameMedia)
+                                Dim MCh1Answer As clsAnswersGenerate
+                                For Each MCh1Answer In instance.Answers
+                                    If MCh1Answer.IncludesMedia Then
+                                        If File.Exists(prmMediaPath & MCh1Answer.AnswerNameMedia) Then
+                                            FileIntoZIPFile = New DiskFile(prmMediaPath & MCh1Answer.AnswerNameMedia)
                                             FileIntoZIPFile.CopyTo(MyZipFile, True)
                                         End If
                                     End If
@@ -863,11 +863,11 @@ Public Module GenerateExam
                                     FileIntoZIPFile = New DiskFile(prmMediaPath & instance.QuestionNameMedia)
                                     FileIntoZIPFile.CopyTo(MyZipFile, True)
                                 End If
-                                Dim YesNoAnswer As clsAnswersGenerate
-                                For Each YesNoAnswer In instance.Answers
-                                    If YesNoAnswer.IncludesMedia Then
-                                        If File.Exists(prmMediaPath & YesNoAnswer.AnswerNameMedia) Then
-                                            FileIntoZIPFile = New DiskFile(prmMediaPath & YesNoAnswer.AnswerNameMedia)
+                                Dim MChNAnswer As clsAnswersGenerate
+                                For Each MChNAnswer In instance.Answers
+                                    If MChNAnswer.IncludesMedia Then
+                                        If File.Exists(prmMediaPath & MChNAnswer.AnswerNameMedia) Then
+                                            FileIntoZIPFile = New DiskFile(prmMediaPath & MChNAnswer.AnswerNameMedia)
                                             FileIntoZIPFile.CopyTo(MyZipFile, True)
                                         End If
                                     End If
@@ -894,21 +894,21 @@ Public Module GenerateExam
                     ' 4. Type 12 detail text is never packed.
                     Select Case instance.TypeQ
                         Case 3
-                            Dim MSHAnswer As clsAnswersGenerate
-                            For Each MSHAnswer In instance.Answers
-                                If MSHAnswer.IncludesMedia Then
-                                    If File.Exists(prmMediaPath & MSHAnswer.AnswerNameMedia) Then
-                                        FileIntoZIPFile = New DiskFile(prmMediaPath & MSHAnswer.AnswerNameMedia)
+                            Dim MCh1Answer As clsAnswersGenerate
+                            For Each MCh1Answer In instance.Answers
+                                If MCh1Answer.IncludesMedia Then
+                                    If File.Exists(prmMediaPath & MCh1Answer.AnswerNameMedia) Then
+                                        FileIntoZIPFile = New DiskFile(prmMediaPath & MCh1Answer.AnswerNameMedia)
                                         FileIntoZIPFile.CopyTo(MyZipFile, True)
                                     End If
                                 End If
                             Next
                         Case 4
-                            Dim MChFormulaAnswer As clsAnswersGenerate
-                            For Each MChFormulaAnswer In instance.Answers
-                                If MChFormulaAnswer.IncludesMedia Then
-                                    If File.Exists(prmMediaPath & MChFormulaAnswer.AnswerNameMedia) Then
-                                        FileIntoZIPFile = New DiskFile(prmMediaPath & MChFormulaAnswer.AnswerNameMedia)
+                            Dim MChNAnswer As clsAnswersGenerate
+                            For Each MChNAnswer In instance.Answers
+                                If MChNAnswer.IncludesMedia Then
+                                    If File.Exists(prmMediaPath & MChNAnswer.AnswerNameMedia) Then
+                                        FileIntoZIPFile = New DiskFile(prmMediaPath & MChNAnswer.AnswerNameMedia)
                                         FileIntoZIPFile.CopyTo(MyZipFile, True)
                                     End If
                                 End If
