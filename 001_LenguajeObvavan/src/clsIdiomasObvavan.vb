@@ -159,7 +159,7 @@ Public Class clsIdiomasObvavanCol
                         For Each espanol In loidiomascol
                             loIdioma = New clsIdiomasObvavan
                             loIdioma.IdIdioma = contador
-                            loIdioma.NombreIdioma = espanol.ToString
+                            loIdioma.NombreIdioma = espanol
                             Me.Add(loIdioma)
                             loIdioma = Nothing
                             contador += 1
@@ -175,7 +175,7 @@ Public Class clsIdiomasObvavanCol
                         For Each ingles In loidiomascol
                             loIdioma = New clsIdiomasObvavan
                             loIdioma.IdIdioma = contador
-                            loIdioma.NombreIdioma = ingles.ToString
+                            loIdioma.NombreIdioma = ingles
                             Me.Add(loIdioma)
                             loIdioma = Nothing
                             contador += 1

@@ -74,9 +74,7 @@ Public Module GenerateExam
     ''' creates it.
     ''' </summary>
     Private Sub ObtenerInformacionExamen(ByVal prmidExamen As UInteger, ByVal ConnectionString As String)
-        Dim QueryForInstructions, QueryForExam As String
-        QueryForInstructions = QryInstructions
-        QueryForExam = QryGeneExam
+        Dim QueryForExam As String
         Dim counter As Integer
         Try
 
@@ -86,7 +84,7 @@ Public Module GenerateExam
             '2.- Opens the connection
             cnn.Open()
             '4.- Creates the command object to run the Transact-SQL query
-            cmd = New OleDbCommand(QueryForInstructions, cnn)
+            cmd = New OleDbCommand(QryInstructions, cnn)
             ' Only the first row of tblGeneralParameters is used. With an empty table, Read
             ' returns False and the .Item calls below throw, which aborts the exam.
             dr = cmd.ExecuteReader
@@ -111,7 +109,7 @@ Public Module GenerateExam
 
 
             '3.- Writes the Transact-SQL query
-            QueryForExam = String.Format(QueryForExam, prmidExamen.ToString)
+            QueryForExam = String.Format(QryGeneExam, prmidExamen.ToString)
 
             '4.- Creates the command object to run the Transact-SQL query
             cmd = New OleDbCommand(QueryForExam, cnn)
@@ -531,7 +529,7 @@ Public Module GenerateExam
                 cnn.Close()
             End If
             cnn = Nothing
-            Throw New System.Exception("Error al cargar la información para generar el examen: " & ex.Message.ToString)
+            Throw New System.Exception("Error al cargar la información para generar el examen: " & ex.Message)
 
         End Try
 
@@ -543,7 +541,6 @@ Public Module GenerateExam
     ''' ¬, so field values must not contain ¬.
     ''' </summary>
     Private Sub CreaArchivoExamen(ByVal IdExam As UInteger, ByVal ExamPath As String, ByVal fileName As String, ByVal MediaPath As String, ByVal HURLFTP As String, ByVal HUserFTP As String, ByVal HPassFTP As String, ByVal HIdioma As Integer)
-        Dim encodingUTF7 As New System.Text.UTF7Encoding
         Dim path As String
         Dim SizeNew As Long
         Dim instance As clsQuestionGenerate

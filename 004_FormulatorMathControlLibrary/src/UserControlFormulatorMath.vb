@@ -136,7 +136,7 @@ Public Class UserControlFormulatorMath
         Catch ex As Exception
 
 
-            Throw New Exception(ex.Message.ToString())
+            Throw New Exception(ex.Message)
 
         End Try
 

@@ -162,7 +162,7 @@ namespace FMLAXCLib {
             // that identifier and must not change.
             System.Guid tmp = new System.Guid(new byte[] { 26, 92, 201, 90, 180, 168, 2, 70, 186, 101, 67, 240, 135, 249, 175, 185 });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out pCP);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
