@@ -56,9 +56,9 @@ namespace FMLAXCLib {
             }
         }
         
-        public void OnChar(uint a) {
+        public void OnChar(uint nChar) {
             if ((this.m_OnCharDelegate != null)) {
-                this.m_OnCharDelegate(a);
+                this.m_OnCharDelegate(nChar);
             }
         }
         
@@ -78,37 +78,37 @@ namespace FMLAXCLib {
         /// The three arguments are passed through in order with no conversion; the same holds for
         /// the other mouse methods.
         /// </summary>
-        public void OnLMouseClick(uint a, int b, int c) {
+        public void OnLMouseClick(uint nFlags, int x, int y) {
             if ((this.m_OnLMouseClickDelegate != null)) {
-                this.m_OnLMouseClickDelegate(a, b, c);
+                this.m_OnLMouseClickDelegate(nFlags, x, y);
             }
         }
         
-        public void OnLMouseDblClick(uint a, int b, int c) {
+        public void OnLMouseDblClick(uint nFlags, int x, int y) {
             if ((this.m_OnLMouseDblClickDelegate != null)) {
-                this.m_OnLMouseDblClickDelegate(a, b, c);
+                this.m_OnLMouseDblClickDelegate(nFlags, x, y);
             }
         }
         
-        public void OnRMouseClick(uint a, int b, int c) {
+        public void OnRMouseClick(uint nFlags, int x, int y) {
             if ((this.m_OnRMouseClickDelegate != null)) {
-                this.m_OnRMouseClickDelegate(a, b, c);
+                this.m_OnRMouseClickDelegate(nFlags, x, y);
             }
         }
         
-        public void OnRMouseDblClick(uint a, int b, int c) {
+        public void OnRMouseDblClick(uint nFlags, int x, int y) {
             if ((this.m_OnRMouseDblClickDelegate != null)) {
-                this.m_OnRMouseDblClickDelegate(a, b, c);
+                this.m_OnRMouseDblClickDelegate(nFlags, x, y);
             }
         }
         
         /// <summary>
-        /// b is passed by reference, so a value the handler assigns goes back to the control. With
-        /// no handler, b stays as the control sent it.
+        /// pfDontProceed is passed by reference, so a value the handler assigns goes back to the
+        /// control. With no handler, pfDontProceed stays as the control sent it.
         /// </summary>
-        public void OnCommand(string a, ref bool b) {
+        public void OnCommand(string strCommandID, ref bool pfDontProceed) {
             if ((this.m_OnCommandDelegate != null)) {
-                this.m_OnCommandDelegate(a, ref b);
+                this.m_OnCommandDelegate(strCommandID, ref pfDontProceed);
             }
         }
         
@@ -158,10 +158,9 @@ namespace FMLAXCLib {
         /// </summary>
         private void Init() {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pCP = null;
-            // FindConnectionPoint takes the identifier of the outgoing interface; this Guid is
-            // that identifier and must not change.
-            System.Guid tmp = new System.Guid(new byte[] { 26, 92, 201, 90, 180, 168, 2, 70, 186, 101, 67, 240, 135, 249, 175, 185 });
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out pCP);
+            // FindConnectionPoint takes the identifier of the outgoing interface, _DFmlaxcEvents.
+            System.Guid eventInterfaceId = typeof(_DFmlaxcEvents).GUID;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref eventInterfaceId, out pCP);
             this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
